@@ -5,7 +5,7 @@ Imports Teigha.Geometry
 Imports Application = IntelliCAD.ApplicationServices.Core.Application
 
 '---------------------Jig Class  for editing circle radius
-Friend Class CircleJig
+Public Class CircleJig
     Inherits EditorInput.EntityJig
     Dim JigCir As Circle
     Dim JigRad As Double
