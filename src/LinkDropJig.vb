@@ -12,6 +12,7 @@ Public Class LinkDropJig : Inherits EntityJig
 	Public Sub New(ByVal BlockIns As Point3d, ByVal BlockID As ObjectId, ByVal BlkScl As Double)
 
 		MyBase.New(New BlockReference(BlockIns, BlockID))
+		BasPnt = BlockIns
 		DwgEdt = IntelliCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor
 		CType(Entity, BlockReference).ScaleFactors = New Scale3d(BlkScl, BlkScl, BlkScl)
 

@@ -15,7 +15,7 @@ Public Class JigTests
 	End Sub
 
 	<Xunit.Fact> Sub LinkDropJigDragsTheBlock()
-		Dim Jig As New LinkDropJig(Nothing, Nothing, 2), Block As Object = Jig.GetEntity()
+		Dim Jig As New LinkDropJig(New Teigha.Geometry.Point3d(2, 0, 0), Nothing, 2), Block As Object = Jig.GetEntity()
 		Console.SetIn(New IO.StringReader("2,0,0
 5,1,0
 
