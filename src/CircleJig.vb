@@ -36,11 +36,11 @@ Public Class CircleJig
         Dim JigRes As PromptDoubleResult
         JigRes = JigPmt.AcquireDistance(PO)
         If JigRes.Status <> PromptStatus.OK Then Return SamplerStatus.Cancel
-        Dim NewPt As Double
-        NewPt = JigRes.Value
+        Dim NewRad As Double
+        NewRad = JigRes.Value
         ' An unchanged distance returns NoChange so the circle is not redrawn for the same radius.
-        If NewPt = JigRad Then Return SamplerStatus.NoChange
-        JigRad = NewPt
+        If NewRad = JigRad Then Return SamplerStatus.NoChange
+        JigRad = NewRad
         Return SamplerStatus.OK
     End Function
 End Class 'Circle jig class
