@@ -6,6 +6,7 @@ Public Class LinkDropJig : Inherits EntityJig
 
 	Private BasPnt As Point3d
 	Private PmtRes As PromptPointResult
+	Private UseMat As Matrix3d
 	Private DwgEdt As Editor
 
 	Public Sub New(ByVal BlockIns As Point3d, ByVal BlockID As ObjectId, ByVal BlkScl As Double)
@@ -23,7 +24,8 @@ Public Class LinkDropJig : Inherits EntityJig
 		If PmtRes.Value.IsEqualTo(BasPnt) Then Return SamplerStatus.NoChange
 		' Moves by the change since the last sample, so BasPnt must be updated after each
 		' move. For example, a cursor going from (2,0) to (5,1) shifts the block by (3,1).
-		Entity.TransformBy(Matrix3d.Displacement(BasPnt.GetVectorTo(PmtRes.Value)))
+		UseMat = Matrix3d.Displacement(BasPnt.GetVectorTo(PmtRes.Value))
+		Entity.TransformBy(UseMat)
 		BasPnt = PmtRes.Value
 		Return SamplerStatus.OK
 	End Function
